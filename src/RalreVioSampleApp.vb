@@ -159,6 +159,9 @@ Partial Public Class RalreVioSampleApp
     End Sub
     Function ReadBarCodeData() As Boolean
         Dim ok As Boolean = False
+        ' Downloads the waiting codes as an automatic mode event does, with acknowledgement.
+        DataEventReceived(Me, EventArgs.Empty)
+        ok = (lblMessage.Text = "GetBarCodes succeeded")
         Return ok
     End Function
     ''' <summary>

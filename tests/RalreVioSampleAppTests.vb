@@ -1,5 +1,3 @@
-Imports System.IO
-Imports Xunit
 
 ' One class, so the tests run one after another: the stand-in scanner reads SCANNER_DEVICES,
 ' which the whole process shares.
@@ -21,6 +19,7 @@ Public Class RalreVioSampleAppTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        If form.btnActivate.Text = "Deactivate" Then form.btnActivate.PerformClick()
         form.Dispose()
         Directory.Delete(devices, True)
     End Sub
@@ -32,5 +31,24 @@ Public Class RalreVioSampleAppTests
         Assert.Equal("hh:mm:ss", form.cboTime.Text)
         Assert.Equal({"BT1"}, form.lstConnection.Items.Cast(Of Object).Select(Function(item) item.ToString()))
         Assert.Equal(0, form.lstConnection.SelectedIndex)
+    End Sub
+
+    <Fact>
+    Public Sub AutomaticModeDownloadsWaitingCodesAtConnectThenOnScannerEvents()
+        form.radAuto.Checked = True
+        ' What Activate does, without its prompt.
+        Assert.True(form.OpenConnection(False))
+        form.UpdateControls(RalreVioSampleApp.DISPLAY_STATE.READY)
+        Assert.True(form.ReadBarCodeData())
+        Assert.Equal({"111,12/01/26,09:30:15", "222"}, form.lstOutput.Items.Cast(Of String)())
+        Assert.DoesNotContain(vbTab, File.ReadAllText(Path.Combine(devices, "BT1.txt")))
+
+        form.btnInitScanner.PerformClick()
+        File.AppendAllText(Path.Combine(devices, "BT1.txt"), "QR" & vbTab & vbTab & "333" & vbLf)
+        Dim deadline As DateTime = DateTime.Now.AddSeconds(5)
+        Do While form.lstOutput.Items.Count < 3 AndAlso DateTime.Now < deadline
+            Application.DoEvents()
+        Loop
+        Assert.Equal("333", form.lstOutput.Items(2))
     End Sub
 End Class
