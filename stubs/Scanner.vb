@@ -148,12 +148,11 @@ Namespace Microvision.BarCodeScanner
             Dim codes As List(Of String) = lines.FindAll(AddressOf IsCode)
             first = Math.Max(first, 0)
             If count < 0 OrElse first + count > codes.Count Then count = Math.Max(codes.Count - first, 0)
-            nReceived = 0
+            nReceived = count
             For Each line As String In codes.GetRange(first, count)
                 ' symbology, timestamp, code
                 Dim part As String() = line.Split(CChar(vbTab))
                 callback(IntPtr.Zero, part(0), part(1), "", part(2), part(2).Length, 0)
-                nReceived += 1
                 If flags <> 0 Then lines.Remove(line)
             Next
             If flags <> 0 Then File.WriteAllLines(DevicePath(device), lines)
