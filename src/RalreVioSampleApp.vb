@@ -13,7 +13,7 @@ Partial Public Class RalreVioSampleApp
     Dim m_fenratraApi As Scanner = New Scanner()
 
     'Application state variables:
-    Const LEN_DEVICE_ID As Integer = 16 'Legnth of device ID in bytes
+    Const LEN_DEVICE_ID As Integer = 16 'Length of device ID in bytes
     Dim mDownload As DOWNLOAD
     ''' <summary>
     ''' Declared as Object, so "+" joins strings at run time.
@@ -158,11 +158,9 @@ Partial Public Class RalreVioSampleApp
         End If
     End Sub
     Function ReadBarCodeData() As Boolean
-        Dim ok As Boolean = False
         ' Downloads the waiting codes as an automatic mode event does, with acknowledgement.
         DataEventReceived(Me, EventArgs.Empty)
-        ok = (lblMessage.Text = "GetBarCodes succeeded")
-        Return ok
+        Return lblMessage.Text = "GetBarCodes succeeded"
     End Function
     ''' <summary>
     ''' Held in a field so the delegate stays referenced for as long as the open connection may call
@@ -173,8 +171,6 @@ Partial Public Class RalreVioSampleApp
     Function OpenConnection(ByVal connectPrompt As Boolean) As Boolean
         m_eventCallback = New EventCallback(AddressOf MyEventCallback)
         Dim connectionInfo As Scanner.ConnectionInfo = CType(lstConnection.SelectedItem, Scanner.ConnectionInfo)
-        Dim connHandle As UInt32
-        Dim ok As Boolean
 
         ' When classofDevice is all ones, only an OK warning is shown. Otherwise Cancel aborts
         ' before any connection is attempted.
@@ -190,15 +186,14 @@ Partial Public Class RalreVioSampleApp
         End If
 
         Try
-            connHandle = m_fenratraApi.OpenConnection(connectionInfo, 0, m_eventCallback, 0)
+            m_fenratraApi.OpenConnection(connectionInfo, 0, m_eventCallback, 0)
             lblMessage.Text = "Scanner connection established"
-            ok = True
         Catch ex As Exception
             lblMessage.Text = "Scanner connection failed"
             MessageBox.Show(ex.Message, MSG_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
         End Try
-        Return ok
+        Return True
     End Function
     Public Function MyEventCallback(ByVal pvParam As IntPtr, ByVal eventType As Scanner.EventType, ByVal pEvent As IntPtr) As UInteger
         If (radAuto.Checked = True) Then

@@ -101,14 +101,13 @@ Namespace Microvision.BarCodeScanner
             Next
         End Sub
 
-        Public Function OpenConnection(ByVal connectionInfo As ConnectionInfo, ByVal pvParam As IntPtr, ByVal callback As EventCallback, ByVal flags As UInt32) As UInt32
+        Public Sub OpenConnection(ByVal connectionInfo As ConnectionInfo, ByVal pvParam As IntPtr, ByVal callback As EventCallback, ByVal flags As UInt32)
             If m_device IsNot Nothing Then Throw New InvalidOperationException("A scanner connection is already open")
             Store(connectionInfo.name, "Paired", True)
             m_device = connectionInfo.name
             m_eventCallback = callback
             m_timer = New Timer(AddressOf Poll, pvParam, 1000, 1000)
-            Return 1UI
-        End Function
+        End Sub
 
         ' Raises the event while the scanner holds codes and sends them on its own.
         Private Sub Poll(ByVal pvParam As Object)
